@@ -70,7 +70,7 @@ Public Class wTV
 
                 Catch excp As Exception
                     ' Fallback thumbnail used when the download fails.
-                    img = New Bitmap("http://www.videoaddin.example/NI0004_4.GIF")
+                    img = New Bitmap(WebRequest.Create("http://www.videoaddin.example/NI0004_4.GIF").GetResponse.GetResponseStream)
 
                 End Try
 
@@ -234,7 +234,7 @@ Public Class wTV
 
             ' Tag holds the embed tag and the thumbnail URL joined by ";". Splitting at the last
             ' ";" keeps any semicolons inside the embed tag with the embed tag.
-            Dim xs As String = Me.ListView1.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView1.SelectedItems(0).Tag.ToString.LastIndexOf(";") - 1)
+            Dim xs As String = Me.ListView1.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView1.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
 
             Try
 
@@ -321,7 +321,7 @@ Public Class wTV
     Private Sub ListView3_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView3.MouseDoubleClick
         If Me.ListView3.SelectedItems.Count > 0 Then
 
-            Dim xs As String = Me.ListView3.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView3.SelectedItems(0).Tag.ToString.LastIndexOf(";") - 1)
+            Dim xs As String = Me.ListView3.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView3.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
 
             Try
 
@@ -337,7 +337,7 @@ Public Class wTV
     Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
         If Me.ListView1.SelectedItems.Count > 0 Then
 
-            Dim xs As String = Me.ListView1.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView1.SelectedItems(0).Tag.ToString.LastIndexOf(";") - 1)
+            Dim xs As String = Me.ListView1.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView1.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
 
             Try
 
