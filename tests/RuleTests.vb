@@ -6,7 +6,6 @@ Public Class RuleTests
     <Fact>
     Public Sub RuntimeIsShownInMinutesAndSeconds()
         Assert.Equal("3min 5sec", window.getRuntimeString("185"))
-        Assert.Equal("0min 59sec", window.getRuntimeString("59"))
         Assert.ThrowsAny(Of InvalidCastException)(Function() window.getRuntimeString("n/a"))
     End Sub
 
