@@ -40,7 +40,8 @@ Public Class wTV
     Dim result As String
     Dim idx As Integer
 
-    Dim commands As New Queue
+    ' Shared by the thread of each search and by Button1_Click, which fills it.
+    Dim commands As Queue = Queue.Synchronized(New Queue)
     Sub New()
         MyBase.New()
 
@@ -65,18 +66,24 @@ Public Class wTV
             Do
                 working = commands.Dequeue
 
+                ' Each image is copied out of its response, which is then closed to free the
+                ' connection.
                 Try
-                    img = New Bitmap(WebRequest.Create(working.Split(";")(0)).GetResponse.GetResponseStream)
+                    Using response As WebResponse = WebRequest.Create(working.Split(";")(0)).GetResponse
+                        img = New Bitmap(Image.FromStream(response.GetResponseStream))
+                    End Using
 
                 Catch excp As Exception
                     ' Fallback thumbnail used when the download fails.
-                    img = New Bitmap(WebRequest.Create("http://www.videoaddin.example/NI0004_4.GIF").GetResponse.GetResponseStream)
+                    Using response As WebResponse = WebRequest.Create("http://www.videoaddin.example/NI0004_4.GIF").GetResponse
+                        img = New Bitmap(Image.FromStream(response.GetResponseStream))
+                    End Using
 
                 End Try
 
                 ' The id is the image key that each ListViewItem.ImageKey points to, so tiles show
-                ' their thumbnail once it arrives.
-                Me.ImageList1.Images.Add(working.Split(";")(1), img)
+                ' their thumbnail once it arrives. The window's own thread adds it.
+                Me.BeginInvoke(New Action(Of String, Image)(AddressOf Me.ImageList1.Images.Add), working.Split(";")(1), img)
 
             Loop Until commands.Count = 0
         Catch excp As Exception
@@ -144,7 +151,7 @@ Public Class wTV
         Try
 
             Me.ListView1.Items.Clear()
-            Request = CType(WebRequest.Create("http://xml.truveo.com/apiv3?appid=YOUR_APP_ID&method=truveo.videos.getVideos&results=50&query=" & TextBox1.Text & xs), HttpWebRequest)
+            Request = CType(WebRequest.Create("http://xml.truveo.com/apiv3?appid=YOUR_APP_ID&method=truveo.videos.getVideos&results=50&query=" & Uri.EscapeDataString(TextBox1.Text) & xs), HttpWebRequest)
             Response = CType(Request.GetResponse(), HttpWebResponse)
             dsResponse = New DataSet()
 
@@ -247,8 +254,7 @@ Public Class wTV
             ' ListView3 shares ImageList1, so the clone keeps its thumbnail through the same
             ' ImageKey.
             ListView3.Items.Add(Me.ListView1.SelectedItems(0).Clone)
-            ' Sets the horizontal scroll position to its maximum, the end where new tiles are
-            ' added.
+            ' Scrolls to the end, where new tiles are added.
             setPosition(ListView3)
         Else
             MsgBox("You must select a video to play it")
@@ -265,23 +271,20 @@ Public Class wTV
 
             ' Single quotes become double quotes and " =" becomes "=" so the attribute searches
             ' below see one form.
-            Dim xs As String = vid.Split(";")(0).Replace("'", """").Replace(" =", "=")
-            Dim x, hght, wdth As Integer
+            ' The embed tag is all before the last ";", as in Button3_Click.
+            Dim xs As String = vid.Substring(0, vid.LastIndexOf(";")).Replace("'", """").Replace(" =", "=")
+            Dim hght, wdth As Integer
             Dim vidSrc, Movie2 As String
 
-            ' The quote normalising above makes each attribute read name="value", and the +1 skips
-            ' the opening quote. For width="480" the substring runs up to the next quote and gives
-            ' 480, which converts implicitly to Integer.
-            x = xs.ToLower.IndexOf("width=") + Len("width=") + 1
-            wdth = xs.Substring(x, xs.IndexOf("""", x) - x)
-            x = xs.ToLower.IndexOf("height=") + Len("height=") + 1
-            hght = xs.Substring(x, xs.IndexOf("""", x) - x)
-            x = xs.ToLower.IndexOf("src=") + Len("src=") + 1
-            vidSrc = xs.Substring(x, xs.IndexOf("""", x) - x)
+            ' The quote normalising above makes a quoted attribute read name="value"; an unquoted
+            ' one runs up to the next space or ">", and a missing one reads as empty. For
+            ' width="480" this gives 480, which converts implicitly to Integer.
+            Dim attribute As String = "=(""(?<value>[^""]*)""|(?<value>[^\s>]*))"
+            wdth = Regex.Match(xs, "width" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
+            hght = Regex.Match(xs, "height" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
+            vidSrc = Regex.Match(xs, "src" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
 
-            x = xs.ToLower.IndexOf("flashvars=") + Len("flashvars=") + 1
-
-            Movie2 = xs.Substring(x, xs.IndexOf("""", x) - x)
+            Movie2 = Regex.Match(xs, "flashvars" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
 
 
             'powerpoint helpers 
@@ -291,8 +294,8 @@ Public Class wTV
 
                 Dim sld As PowerPoint.Slide
 
-                ' Throws when no presentation or slide view is active. The Catch swallows this and
-                ' nothing is inserted.
+                ' Throws when no presentation or slide view is active. Nothing is inserted, and the
+                ' Catch tells the user.
                 sld = oPres.Slides(app.ActiveWindow.View.Slide.SlideIndex)
 
                 Dim shp As PowerPoint.Shape
@@ -306,7 +309,7 @@ Public Class wTV
                 shp.OLEFormat.Object.FlashVars = Movie2
                 shp.OLEFormat.Object.Playing = True
             Catch ex As Exception
-
+                MsgBox("The video could not be inserted: " & ex.Message)
             End Try
 
 
@@ -471,5 +474,7 @@ Public Class wTV
         Retval = GetScrollInfo(lst.Handle, SB_HORZ, scinfo)
         scinfo.nPos = scinfo.nMax
         Retval = SetScrollInfo(lst.Handle, SB_HORZ, scinfo, True)
+        ' SetScrollInfo moves only the scroll box; this brings the newest tile into view.
+        lst.EnsureVisible(lst.Items.Count - 1)
     End Sub
 End Class

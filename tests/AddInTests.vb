@@ -58,6 +58,7 @@ Public Class AddInTests
     <InlineData("", "Long", "Fair", "Rent", "1003")>
     <InlineData("", "(none)", "Poor", "Buy", "1004")>
     <InlineData("OCEAN", Nothing, Nothing, Nothing, "1001 1002 1003 1007")>
+    <InlineData("ocean & reefs", Nothing, Nothing, Nothing, "1003")>
     Public Sub SearchListsTheFlashVideosWithAnEmbedTagThatMatch(ByVal keywords As String, ByVal length As String, ByVal quality As String, ByVal cost As String, ByVal ids As String)
         Dim results As ListView = Search(keywords, length, quality, cost)
         Assert.Equal(ids, String.Join(" ", results.Items.Cast(Of ListViewItem)().Select(Function(i) i.ImageKey)))
@@ -80,6 +81,10 @@ Public Class AddInTests
     Public Sub ThumbnailsLoadUnderEachVideosIdWithTheFallbackForAFailedOne()
         Dim results As ListView = Search("")
         Dim images As ImageList = results.LargeImageList
+        ' The thread hands each thumbnail to the window's own thread, which adds it only while
+        ' it handles its messages.
+        Threading.Thread.Sleep(2000)
+        Assert.Empty(images.Images)
         Dim deadline As Date = Now.AddSeconds(20)
         Do While images.Images.Count < results.Items.Count AndAlso Now < deadline
             Application.DoEvents()
@@ -123,18 +128,22 @@ Public Class AddInTests
         Assert.Equal("playVideo('')", browser.Scripts.Last())
     End Sub
 
-    <Fact>
-    Public Sub InsertPutsTheFlashObjectOnTheShownSlideAndClosesTheWindow()
-        Search("mountain").Items(0).Selected = True
+    <Theory>
+    <InlineData("mountain", 400, 300, "http://player.videoservice.example/flash/1002.swf", "vid=1002&lang=en")>
+    <InlineData("reefs", 480, 360, "http://player.videoservice.example/flash/1003.swf", "vid=1003&hd=0")>
+    <InlineData("storm", 640, 360, "http://player.videoservice.example/flash/1007.swf", "vid=1007&loop=1")>
+    <InlineData("city", 320, 240, "http://player.videoservice.example/flash/1008.swf", "")>
+    Public Sub InsertPutsTheFlashObjectOnTheShownSlideAndClosesTheWindow(ByVal keywords As String, ByVal width As Single, ByVal height As Single, ByVal movie As String, ByVal flashVars As String)
+        Search(keywords).Items(0).Selected = True
         Find(Of Button)("Button2").PerformClick()
 
         Assert.Equal({0, 1, 0}, pres.Slides.Cast(Of PowerPoint.Slide)().Select(Function(s) s.Shapes.Count))
         Dim shp As PowerPoint.Shape = pres.Slides(2).Shapes.Cast(Of PowerPoint.Shape)().Single()
         Assert.Equal("ShockwaveFlash.ShockwaveFlash", shp.OLEFormat.ProgID)
-        Assert.Equal({400.0F, 300.0F}, {shp.Width, shp.Height})
+        Assert.Equal({width, height}, {shp.Width, shp.Height})
         Dim flash As Object = shp.OLEFormat.Object
-        Assert.Equal("http://player.videoservice.example/flash/1002.swf", flash.Movie)
-        Assert.Equal("vid=1002&lang=en", flash.FlashVars)
+        Assert.Equal(movie, flash.Movie)
+        Assert.Equal(flashVars, flash.FlashVars)
         Assert.Equal({"transparent", True, True}, New Object() {flash.wMode, flash.EmbedMovie, flash.Playing})
         Assert.True(window.IsDisposed)
     End Sub
