@@ -100,36 +100,36 @@ Public Class wTV
         Dim lvItem As System.Windows.Forms.ListViewItem
         Dim dt As DataTable
         Dim dr As DataRow
-        Dim xs As String
+        Dim filters As String
         ' Starts with a space so the filters stay apart from the keywords appended in the request
         ' URL.
-        xs = " "
+        filters = " "
 
         ' "(none)" matches no Case, so it adds no filter, the same as having nothing selected.
         If Me.ComboBox1.SelectedIndex <> -1 Then
             Select Case Me.ComboBox1.Text
                 Case "Short"
-                    xs &= " runtime:<2 "
+                    filters &= " runtime:<2 "
                 Case "Medium"
-                    xs &= " runtime:>2 AND runtime:<10 "
+                    filters &= " runtime:>2 AND runtime:<10 "
                 Case "Long"
-                    xs &= " runtime:>10 "
+                    filters &= " runtime:>10 "
             End Select
         End If
         ' Always added because results are played and inserted as Flash objects.
-        xs &= " format:flash "
+        filters &= " format:flash "
 
 
         If Me.ComboBox4.SelectedIndex <> -1 Then
             Select Case Me.ComboBox4.Text
                 Case "Poor"
-                    xs &= " quality:poor "
+                    filters &= " quality:poor "
                 Case "Fair"
-                    xs &= " quality:fair "
+                    filters &= " quality:fair "
                 Case "Good"
-                    xs &= " quality:good "
+                    filters &= " quality:good "
                 Case "Excellent"
-                    xs &= " quality:excellent "
+                    filters &= " quality:excellent "
 
             End Select
         End If
@@ -138,20 +138,20 @@ Public Class wTV
         If Me.ComboBox3.SelectedIndex <> -1 Then
             Select Case Me.ComboBox3.Text
                 Case "Free"
-                    xs &= " type:free "
+                    filters &= " type:free "
                 Case "Subscription"
-                    xs &= " type:sub "
+                    filters &= " type:sub "
                 Case "Rent"
-                    xs &= " type:rent "
+                    filters &= " type:rent "
                 Case "Buy"
-                    xs &= " type:buy "
+                    filters &= " type:buy "
             End Select
         End If
 
         Try
 
             Me.ListView1.Items.Clear()
-            Request = CType(WebRequest.Create("http://xml.truveo.com/apiv3?appid=YOUR_APP_ID&method=truveo.videos.getVideos&results=50&query=" & Uri.EscapeDataString(TextBox1.Text) & xs), HttpWebRequest)
+            Request = CType(WebRequest.Create("http://xml.truveo.com/apiv3?appid=YOUR_APP_ID&method=truveo.videos.getVideos&results=50&query=" & Uri.EscapeDataString(TextBox1.Text) & filters), HttpWebRequest)
             Response = CType(Request.GetResponse(), HttpWebResponse)
             dsResponse = New DataSet()
 
@@ -241,11 +241,11 @@ Public Class wTV
 
             ' Tag holds the embed tag and the thumbnail URL joined by ";". Splitting at the last
             ' ";" keeps any semicolons inside the embed tag with the embed tag.
-            Dim xs As String = Me.ListView1.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView1.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
+            Dim embedTag As String = Me.ListView1.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView1.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
 
             Try
 
-                AxWebBrowser1.Document.ParentWindow.execScript("playVideo('" & ToScriptString(xs) & "')", "JScript")
+                AxWebBrowser1.Document.ParentWindow.execScript("playVideo('" & ToScriptString(embedTag) & "')", "JScript")
 
             Catch ex As Exception
 
@@ -272,19 +272,19 @@ Public Class wTV
             ' Single quotes become double quotes and " =" becomes "=" so the attribute searches
             ' below see one form.
             ' The embed tag is all before the last ";", as in Button3_Click.
-            Dim xs As String = vid.Substring(0, vid.LastIndexOf(";")).Replace("'", """").Replace(" =", "=")
+            Dim embedTag As String = vid.Substring(0, vid.LastIndexOf(";")).Replace("'", """").Replace(" =", "=")
             Dim hght, wdth As Integer
-            Dim vidSrc, Movie2 As String
+            Dim vidSrc, flashVars As String
 
             ' The quote normalising above makes a quoted attribute read name="value"; an unquoted
             ' one runs up to the next space or ">", and a missing one reads as empty. For
             ' width="480" this gives 480, which converts implicitly to Integer.
             Dim attribute As String = "=(""(?<value>[^""]*)""|(?<value>[^\s>]*))"
-            wdth = Regex.Match(xs, "width" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
-            hght = Regex.Match(xs, "height" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
-            vidSrc = Regex.Match(xs, "src" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
+            wdth = Regex.Match(embedTag, "width" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
+            hght = Regex.Match(embedTag, "height" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
+            vidSrc = Regex.Match(embedTag, "src" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
 
-            Movie2 = Regex.Match(xs, "flashvars" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
+            flashVars = Regex.Match(embedTag, "flashvars" & attribute, RegexOptions.IgnoreCase).Groups("value").Value
 
 
             'powerpoint helpers 
@@ -306,7 +306,7 @@ Public Class wTV
                 ' Movie and FlashVars come from the src and flashvars attributes of the embed tag.
                 shp.OLEFormat.Object.Movie = vidSrc
                 shp.OLEFormat.Object.EmbedMovie = True
-                shp.OLEFormat.Object.FlashVars = Movie2
+                shp.OLEFormat.Object.FlashVars = flashVars
                 shp.OLEFormat.Object.Playing = True
             Catch ex As Exception
                 MsgBox("The video could not be inserted: " & ex.Message)
@@ -324,11 +324,11 @@ Public Class wTV
     Private Sub ListView3_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView3.MouseDoubleClick
         If Me.ListView3.SelectedItems.Count > 0 Then
 
-            Dim xs As String = Me.ListView3.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView3.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
+            Dim embedTag As String = Me.ListView3.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView3.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
 
             Try
 
-                AxWebBrowser1.Document.ParentWindow.execScript("playVideo('" & ToScriptString(xs) & "')", "JScript")
+                AxWebBrowser1.Document.ParentWindow.execScript("playVideo('" & ToScriptString(embedTag) & "')", "JScript")
 
             Catch ex As Exception
 
@@ -340,11 +340,11 @@ Public Class wTV
     Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
         If Me.ListView1.SelectedItems.Count > 0 Then
 
-            Dim xs As String = Me.ListView1.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView1.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
+            Dim embedTag As String = Me.ListView1.SelectedItems(0).Tag.ToString.Substring(0, Me.ListView1.SelectedItems(0).Tag.ToString.LastIndexOf(";"))
 
             Try
 
-                AxWebBrowser1.Document.ParentWindow.execScript("playVideo('" & ToScriptString(xs) & "')", "JScript")
+                AxWebBrowser1.Document.ParentWindow.execScript("playVideo('" & ToScriptString(embedTag) & "')", "JScript")
 
             Catch ex As Exception
 
@@ -371,16 +371,16 @@ Public Class wTV
         Dim dte As DateTime = DateTime.Parse(str)
         Dim dt As Long = DateDiff(DateInterval.Second, dte, Now)
         Dim tme As Long = Convert.ToInt64((dt))
-        Dim xs As String
+        Dim plural As String
         ' A dateFound in the future makes dt negative, and it is reported here as negative
         ' seconds.
         If tme < 60 Then
             If tme = 1 Then
-                xs = ""
+                plural = ""
             Else
-                xs = "s"
+                plural = "s"
             End If
-            Return "" & tme & " second" & xs & " ago"
+            Return "" & tme & " second" & plural & " ago"
 
         Else
             ' Math.Round rounds halves to even, so 90 s gives 2 minutes and 150 s also gives 2
@@ -390,12 +390,12 @@ Public Class wTV
             If min < 60 Then
 
                 If min = 1 Then
-                    xs = ""
+                    plural = ""
                 Else
-                    xs = "s"
+                    plural = "s"
                 End If
 
-                Return "" & min & " minute" & xs & " ago"
+                Return "" & min & " minute" & plural & " ago"
 
             Else
 
@@ -403,22 +403,22 @@ Public Class wTV
                 If hour < 24 Then
 
                     If hour = 1 Then
-                        xs = ""
+                        plural = ""
                     Else
-                        xs = "s"
+                        plural = "s"
                     End If
 
-                    Return "" & hour & " hour" & xs & " ago"
+                    Return "" & hour & " hour" & plural & " ago"
                 Else
 
                     Dim day As Long = Math.Round(dt / 86400)
                     If day < 30 Then
                         If day = 1 Then
-                            xs = ""
+                            plural = ""
                         Else
-                            xs = "s"
+                            plural = "s"
                         End If
-                        Return "" & day & " day" & xs & " ago"
+                        Return "" & day & " day" & plural & " ago"
                     Else
 
                         ' A month counts as 30 days (2592000 s) and a year below as 360 days
@@ -427,21 +427,21 @@ Public Class wTV
                         If mth < 12 Then
 
                             If mth = 1 Then
-                                xs = ""
+                                plural = ""
                             Else
-                                xs = "s"
+                                plural = "s"
                             End If
 
-                            Return "" & mth & " month" & xs & " ago"
+                            Return "" & mth & " month" & plural & " ago"
                         Else
 
                             Dim year As Long = Math.Round(dt / 31104000)
                             If year = 1 Then
-                                xs = ""
+                                plural = ""
                             Else
-                                xs = "s"
+                                plural = "s"
                             End If
-                            Return "" & year & " year" & xs & " ago"
+                            Return "" & year & " year" & plural & " ago"
                         End If
                     End If
                 End If
