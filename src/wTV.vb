@@ -370,17 +370,16 @@ Public Class wTV
     Function getShortDateString(ByVal str As String) As String
         Dim dte As DateTime = DateTime.Parse(str)
         Dim dt As Long = DateDiff(DateInterval.Second, dte, Now)
-        Dim tme As Long = Convert.ToInt64((dt))
         Dim plural As String
         ' A dateFound in the future makes dt negative, and it is reported here as negative
         ' seconds.
-        If tme < 60 Then
-            If tme = 1 Then
+        If dt < 60 Then
+            If dt = 1 Then
                 plural = ""
             Else
                 plural = "s"
             End If
-            Return "" & tme & " second" & plural & " ago"
+            Return "" & dt & " second" & plural & " ago"
 
         Else
             ' Math.Round rounds halves to even, so 90 s gives 2 minutes and 150 s also gives 2
@@ -467,13 +466,12 @@ Public Class wTV
     Sub setPosition(ByVal lst As ListView)
 
         Dim scinfo As wTV.SCROLLINFO
-        Dim Retval As Integer
         ' GetScrollInfo needs cbSize set to the structure size before the call.
         scinfo.cbSize = Runtime.InteropServices.Marshal.SizeOf(scinfo)
         scinfo.fMask = SIF_ALL
-        Retval = GetScrollInfo(lst.Handle, SB_HORZ, scinfo)
+        GetScrollInfo(lst.Handle, SB_HORZ, scinfo)
         scinfo.nPos = scinfo.nMax
-        Retval = SetScrollInfo(lst.Handle, SB_HORZ, scinfo, True)
+        SetScrollInfo(lst.Handle, SB_HORZ, scinfo, True)
         ' SetScrollInfo moves only the scroll box; this brings the newest tile into view.
         lst.EnsureVisible(lst.Items.Count - 1)
     End Sub
